@@ -7,6 +7,8 @@ Partial Friend NotInheritable Class Globals
     ''' </summary>
     Private Shared _factory As Microsoft.Office.Tools.Outlook.Factory
 
+    Private Shared _ThisAddIn As ThisAddIn
+
     Private Shared _ThisRibbonCollection As ThisRibbonCollection
 
     Private Shared _ThisFormRegionCollection As ThisFormRegionCollection

@@ -506,3 +506,46 @@ Public Class PassInfo
     <XmlElement()> Public ZipFile As String = ""
     <XmlElement()> Public ZipPass As String = ""
 End Class
+
+''' <summary>
+''' Attachments saved by CheckAttachFile. IsCompression is True when at least one of them is not
+''' already an encrypted zip.
+''' </summary>
+Public Class AttachFileList
+    Public FList As New List(Of AttachFileInfo)
+    Public IsCompression As Boolean = False
+End Class
+
+Public Class AttachFileInfo
+    Public FName As String = ""
+    Public IsCompTarget As Boolean = False
+End Class
+
+Public Enum EnumAddrType
+    AddrTo
+    AddrCc
+    AddrBcc
+End Enum
+
+''' <summary>
+''' Recipients sorted by CheckAddrList: InternalList for hosts in MyDomain, ExternalList for the rest.
+''' </summary>
+Public Class AddrList
+    Public InternalList As New List(Of AddrInfo)
+    Public ExternalList As New List(Of AddrInfo)
+End Class
+
+Public Class AddrInfo
+    Public AddrType As EnumAddrType = EnumAddrType.AddrTo
+    Public Addr As String = ""
+End Class
+
+''' <summary>
+''' The choices made in FormZipComp for one send.
+''' </summary>
+Public Class DataZipParam
+    Public IsZipComp As Boolean = False
+    Public ZipPassword As String = ""
+    Public IsCreatePasswordMail As Boolean = False
+    Public IsRegistDomain As Boolean = False
+End Class
