@@ -9,7 +9,7 @@ Public NotInheritable Class ThisAddIn
     Inherits Microsoft.Office.Tools.Outlook.OutlookAddInBase
 
     Private Sub ThisAddIn_Startup() Handles Me.Startup
-
+        ZennetroPpapSysIns.GetInstance().LoadPpapEnv()
     End Sub
 
     Private Sub ThisAddIn_Shutdown() Handles Me.Shutdown
@@ -21,7 +21,7 @@ Public NotInheritable Class ThisAddIn
     ''' </summary>
     ''' <param name="item"></param>
     ''' <param name="cancel"></param>
-    Private Sub MyItem_Send(item As Object, ByRef cancel As Boolean)
+    Private Sub MyItem_Send(item As Object, ByRef cancel As Boolean) Handles Application.ItemSend
 
         ' Only MailItem sends are checked. Any other item is sent unchanged with cancel left
         ' False.

@@ -1,0 +1,22 @@
+Imports System.IO
+Imports Xunit
+
+Public Class StartTests
+    Public Sub New()
+        Reset()
+    End Sub
+
+    <Fact>
+    Public Sub HostLoadsSettingsRibbonAndSendCheck()
+        Assert.Contains("<PrefixZip>Cre_</PrefixZip>", StartedEnv)
+        Assert.True(File.Exists(Sys.RirekiFile))
+        Assert.True(Directory.Exists(Sys.ZipWorkPath))
+        Dim ribbonTab = Host.Ribbon.Tabs.Single()
+        Assert.Equal("ZennetroPpap", ribbonTab.Label)
+        Assert.Equal({"PW履歴", "設定"}, ribbonTab.Groups.Single().Items.Select(Function(b) b.Label))
+
+        Dim dialogs = WhenMessage()
+        Assert.True(Host.Send(Host.Compose("someone@outside.example", "", "", "no files", "body", "")))
+        Assert.Empty(dialogs)
+    End Sub
+End Class
