@@ -160,9 +160,11 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Property Type As OlAttachmentType = OlAttachmentType.olByValue
         Public ReadOnly Property PropertyAccessor As New PropertyAccessor
 
+        ''' <summary>A plain attachment: its attach flags (0x3714) are 0, and it has no content ID (0x3712).</summary>
         Friend Sub New(owner As Attachments, data As Byte())
             Me.owner = owner
             Me.data = data
+            PropertyAccessor.SetProperty("http://schemas.microsoft.com/mapi/proptag/0x37140003", 0)
         End Sub
 
         Friend Function Copy(newOwner As Attachments) As Attachment

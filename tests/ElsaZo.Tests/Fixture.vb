@@ -17,6 +17,9 @@ Friend Module Fixture
     Private ReadOnly guard As New Timer With {.Interval = 500}
     Private ReadOnly opened As New Dictionary(Of Form, Date)
 
+    ''' <summary>Mails that the add-in displayed (MailItem.Display), since the test began.</summary>
+    Friend ReadOnly DisplayedMails As New List(Of MailItem)
+
     ''' <summary>oyazippapenv.xml as the first start wrote it.</summary>
     Friend StartedEnv As String
 
@@ -27,6 +30,7 @@ Friend Module Fixture
             If started Is Nothing Then
                 started = New OutlookHost
                 StartedEnv = File.ReadAllText(Sys.EnvFile)
+                AddHandler started.Application.Inspectors.NewInspector, Sub(i) DisplayedMails.Add(CType(i.CurrentItem, MailItem))
                 AddHandler guard.Tick, AddressOf CloseForgotten
                 guard.Start()
             End If
@@ -53,6 +57,7 @@ Friend Module Fixture
         Next
         timers.Clear()
         failures.Clear()
+        DisplayedMails.Clear()
         For Each f In {Sys.EnvFile, Sys.RirekiFile, Sys.PassNotifyFile}
             File.Delete(f)
         Next
@@ -95,6 +100,16 @@ Friend Module Fixture
         Return seen
     End Function
 
+    ''' <summary>Closes any dialog that shows; returns where their titles will be.</summary>
+    Friend Function AnyDialog() As List(Of String)
+        Dim seen As New List(Of String)
+        WhenShown(Function(f) True, Sub(f)
+                                         seen.Add(f.Text)
+                                         f.Close()
+                                     End Sub)
+        Return seen
+    End Function
+
     ''' <summary>Fails with what went wrong inside a dialog.</summary>
     Friend Sub Verify()
         Xunit.Assert.Empty(failures)
@@ -123,6 +138,30 @@ Friend Module Fixture
             File.WriteAllText(paths.Last(), namesAndTexts(i + 1))
         Next
         Return String.Join(";", paths)
+    End Function
+
+    ''' <summary>A zip holding a.txt, encrypted when a password is given.</summary>
+    Friend Function MakeZip(name As String, password As String) As String
+        Dim zipPath = Path.Combine(Path.GetDirectoryName(MakeFiles("a.txt", "A")), name)
+        Using zip As New Ionic.Zip.ZipFile
+            zip.Password = password
+            zip.AddEntry("a.txt", "A")
+            zip.Save(zipPath)
+        End Using
+        Return zipPath
+    End Function
+
+    ''' <summary>The entries of the mail's one zip, as "name:text", read with the password and Shift_JIS names.</summary>
+    Friend Function ReadZip(mail As MailItem, password As String) As String()
+        Dim zipPath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        mail.Attachments(1).SaveAsFile(zipPath)
+        Using zip = Ionic.Zip.ZipFile.Read(zipPath, New Ionic.Zip.ReadOptions With {.Encoding = Text.Encoding.GetEncoding("shift_jis")})
+            Return zip.Entries.Select(Function(e)
+                                          Dim data As New MemoryStream
+                                          e.ExtractWithPassword(data, password)
+                                          Return e.FileName & ":" & Text.Encoding.UTF8.GetString(data.ToArray())
+                                      End Function).ToArray()
+        End Using
     End Function
 
     Friend Function WorkFiles() As String()

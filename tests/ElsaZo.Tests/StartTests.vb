@@ -15,8 +15,10 @@ Public Class StartTests
         Assert.Equal("ZennetroPpap", ribbonTab.Label)
         Assert.Equal({"PW履歴", "設定"}, ribbonTab.Groups.Single().Items.Select(Function(b) b.Label))
 
-        Dim dialogs = WhenMessage()
+        Dim dialogs = AnyDialog()
         Assert.True(Host.Send(Host.Compose("someone@outside.example", "", "", "no files", "body", "")))
         Assert.Empty(dialogs)
+        Assert.False(Host.Send(Host.Compose("someone@outside.example", "", "", "files", "body", MakeFiles("a.txt", "A"))))
+        Assert.Equal({"添付ファイル圧縮"}, dialogs)
     End Sub
 End Class
