@@ -114,34 +114,18 @@ Namespace Microsoft.Office.Tools.Outlook
         Protected Sub EndInit()
         End Sub
 
-        Protected Overridable Sub Initialize()
+        Protected Overridable Sub Initialize() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.Initialize
         End Sub
 
-        Protected MustOverride Sub InitializeDataBindings()
-        Protected MustOverride Sub FinishInitialization()
+        Protected MustOverride Sub InitializeDataBindings() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.InitializeDataBindings
+        Protected MustOverride Sub FinishInitialization() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.FinishInitialization
 
         Protected Overridable Sub OnStartup()
             RaiseEvent Startup(Me, EventArgs.Empty)
         End Sub
 
-        Protected Overridable Sub OnShutdown()
+        Protected Overridable Sub OnShutdown() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.OnShutdown
             RaiseEvent Shutdown(Me, EventArgs.Empty)
-        End Sub
-
-        Private Sub EntryInitialize() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.Initialize
-            Initialize()
-        End Sub
-
-        Private Sub EntryInitializeDataBindings() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.InitializeDataBindings
-            InitializeDataBindings()
-        End Sub
-
-        Private Sub EntryFinishInitialization() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.FinishInitialization
-            FinishInitialization()
-        End Sub
-
-        Private Sub EntryOnShutdown() Implements Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint.OnShutdown
-            OnShutdown()
         End Sub
     End Class
 
