@@ -114,6 +114,12 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Sub SetProperty(SchemaName As String, Value As Object)
             values(SchemaName) = Value
         End Sub
+
+        Friend Sub CopyTo(other As PropertyAccessor)
+            For Each pair In values
+                other.values(pair.Key) = pair.Value
+            Next
+        End Sub
     End Class
 
     Public Class Attachments
@@ -169,7 +175,7 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Friend Function Copy(newOwner As Attachments) As Attachment
             Dim at As New Attachment(newOwner, data) With {.FileName = FileName, .Type = Type}
-            at._PropertyAccessor = PropertyAccessor
+            PropertyAccessor.CopyTo(at.PropertyAccessor)
             Return at
         End Function
 
