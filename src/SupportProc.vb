@@ -64,17 +64,27 @@ Public Class ZennetroPpapUtil
 
     ''' <summary>
     ''' An attachment counts as part of the body if it has a nonzero content ID, any hidden flag
-    ''' text, or is an OLE object. Any one of these tests is enough.
+    ''' text, or is an OLE object. Any one of these tests is enough. A property that the attachment
+    ''' does not have counts as not set.
     ''' </summary>
     Private Shared Function IsAttachEmbedded(ByVal at As Microsoft.Office.Interop.Outlook.Attachment) As Boolean
         Dim PR_ATTACH_CONTENT_ID As String = "http://schemas.microsoft.com/mapi/proptag/0x37140003"
         Dim PR_ATTACHMENT_HIDDEN As String = "http://schemas.microsoft.com/mapi/proptag/0x3712001E"
         Dim ret As Boolean = False
         Dim cid As Integer = 0
+        Dim hidden As String = ""
 
-        cid = DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACH_CONTENT_ID), Integer)
+        ' GetProperty raises an error for a property that the attachment does not have.
+        Try
+            cid = DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACH_CONTENT_ID), Integer)
+        Catch ex As Exception
+        End Try
         If Not cid.Equals(0) Then ret = True
-        If String.IsNullOrEmpty(DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACHMENT_HIDDEN), String)) = False Then ret = True
+        Try
+            hidden = DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACHMENT_HIDDEN), String)
+        Catch ex As Exception
+        End Try
+        If String.IsNullOrEmpty(hidden) = False Then ret = True
         If at.Type = Microsoft.Office.Interop.Outlook.OlAttachmentType.olOLE Then ret = True    'インライン画像
 
         Return ret

@@ -104,10 +104,10 @@ Namespace Microsoft.Office.Interop.Outlook
     Public Class PropertyAccessor
         Private ReadOnly values As New Dictionary(Of String, Object)
 
-        ''' <summary>A property that was never set reads as Nothing.</summary>
+        ''' <summary>A property that was never set raises an error, as Outlook's does.</summary>
         Public Function GetProperty(SchemaName As String) As Object
             Dim value As Object = Nothing
-            values.TryGetValue(SchemaName, value)
+            If Not values.TryGetValue(SchemaName, value) Then Throw New System.Runtime.InteropServices.COMException("プロパティ """ & SchemaName & """ が不明か、見つかりません。")
             Return value
         End Function
 
@@ -166,11 +166,10 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Property Type As OlAttachmentType = OlAttachmentType.olByValue
         Public ReadOnly Property PropertyAccessor As New PropertyAccessor
 
-        ''' <summary>A plain attachment: its attach flags (0x3714) are 0, and it has no content ID (0x3712).</summary>
+        ''' <summary>A plain attachment: it has neither attach flags (0x3714) nor a content ID (0x3712).</summary>
         Friend Sub New(owner As Attachments, data As Byte())
             Me.owner = owner
             Me.data = data
-            PropertyAccessor.SetProperty("http://schemas.microsoft.com/mapi/proptag/0x37140003", 0)
         End Sub
 
         Friend Function Copy(newOwner As Attachments) As Attachment
