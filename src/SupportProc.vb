@@ -48,7 +48,13 @@ Public Class ZennetroPpapUtil
 
             ' ZipWorkPath is joined with no separator, so it must end with one. Each attachment is
             ' written to disk here, and DeleteAttachFile or CreateZip must remove it later.
+            ' A name that an earlier attachment of this mail already took gets a number, e.g. a(2).txt.
             Dim path As String = sysIns.ZipWorkPath & at.FileName
+            Dim seq As Integer = 1
+            While rets.FList.Exists(Function(f) String.Equals(f.FName, path, StringComparison.OrdinalIgnoreCase))
+                seq = seq + 1
+                path = sysIns.ZipWorkPath & System.IO.Path.GetFileNameWithoutExtension(at.FileName) & "(" & seq & ")" & System.IO.Path.GetExtension(at.FileName)
+            End While
             at.SaveAsFile(path)
             Dim fInfo As New AttachFileInfo
             fInfo.FName = path

@@ -18,7 +18,7 @@ Public Class SendTests
     <Fact>
     Public Sub ZipOnSendDraftsThePasswordNotice()
         Dim mail = Host.Compose("Taro <taro@outside.example>", "cc@partner.example", "bcc@outside.example", "資料", "本文",
-                                MakeFiles("見積書.txt", "estimate", "b.csv", "1,2"))
+                                MakeFiles("見積書.txt", "estimate", "b.csv", "1,2") & ";" & MakeFiles("b.csv", "3,4"))
         WhenShown(Of FormZipComp)(Sub(f)
                                       Assert.True(Find(Of CheckBox)(f, "chkAutoPassword").Checked)
                                       Assert.True(Find(Of CheckBox)(f, "chkPasswordMail").Checked)
@@ -32,7 +32,7 @@ Public Class SendTests
         Dim kept = PassRireki.XmlDeserialize(Sys.RirekiFile).ZipRireki.Single()
         Assert.Equal(zipName, kept.ZipFile)
         Assert.Matches("^[a-zA-Z0-9!#$%&'()\[\]+\-*{};:,.?_]{10}$", kept.ZipPass)
-        Assert.Equal({"見積書.txt:estimate", "b.csv:1,2"}, ReadZip(mail, kept.ZipPass))
+        Assert.Equal({"見積書.txt:estimate", "b.csv:1,2", "b(2).csv:3,4"}, ReadZip(mail, kept.ZipPass))
         Assert.Empty(WorkFiles())
 
         Dim notice = DisplayedMails.Single()
