@@ -200,7 +200,7 @@ Public Class FormZennetroPpapEnv
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         Finally
-            If Not tmpForm Is Nothing Then tmpForm = Nothing
+            If Not tmpForm Is Nothing Then tmpForm.Dispose() : tmpForm = Nothing
         End Try
     End Sub
 

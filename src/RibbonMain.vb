@@ -22,6 +22,7 @@ Public Class RibbonMain
             MessageBox.Show(ex.Message)
         Finally
             If frm IsNot Nothing Then
+                frm.Dispose()
                 frm = Nothing
             End If
         End Try
@@ -41,6 +42,7 @@ Public Class RibbonMain
             MessageBox.Show(ex.Message)
         Finally
             If frm IsNot Nothing Then
+                frm.Dispose()
                 frm = Nothing
             End If
         End Try

@@ -60,9 +60,12 @@ Public NotInheritable Class ThisAddIn
 
             ' 送信チェックフォーム表示
             Dim form = New FormZipComp
+            Dim dlgResult = form.ShowDialog()
+            ' ZipParam is a plain field, so it can still be read once the form is disposed.
+            form.Dispose()
             ' A dialog that returns without a ZipParam is handled like Cancel, so the send is
             ' stopped rather than going ahead with no choice recorded.
-            If form.ShowDialog() = DialogResult.Cancel OrElse form.ZipParam Is Nothing Then
+            If dlgResult = DialogResult.Cancel OrElse form.ZipParam Is Nothing Then
                 ' キャンセルの場合
                 '   一括圧縮済みファイルを削除
                 ZennetroPpapUtil.DeleteAttachFile(attFilelist)
