@@ -69,28 +69,28 @@ Public Class ZennetroPpapUtil
     End Function
 
     ''' <summary>
-    ''' An attachment counts as part of the body if it has a nonzero content ID, any hidden flag
-    ''' text, or is an OLE object. Any one of these tests is enough. A property that the attachment
+    ''' An attachment counts as part of the body if it has nonzero attach flags, a content ID, or
+    ''' is an OLE object. Any one of these tests is enough. A property that the attachment
     ''' does not have counts as not set.
     ''' </summary>
     Private Shared Function IsAttachEmbedded(ByVal at As Microsoft.Office.Interop.Outlook.Attachment) As Boolean
-        Dim PR_ATTACH_CONTENT_ID As String = "http://schemas.microsoft.com/mapi/proptag/0x37140003"
-        Dim PR_ATTACHMENT_HIDDEN As String = "http://schemas.microsoft.com/mapi/proptag/0x3712001E"
+        Dim PR_ATTACH_FLAGS As String = "http://schemas.microsoft.com/mapi/proptag/0x37140003"
+        Dim PR_ATTACH_CONTENT_ID As String = "http://schemas.microsoft.com/mapi/proptag/0x3712001E"
         Dim ret As Boolean = False
-        Dim cid As Integer = 0
-        Dim hidden As String = ""
+        Dim flags As Integer = 0
+        Dim cid As String = ""
 
         ' GetProperty raises an error for a property that the attachment does not have.
         Try
-            cid = DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACH_CONTENT_ID), Integer)
+            flags = DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACH_FLAGS), Integer)
         Catch ex As Exception
         End Try
-        If Not cid.Equals(0) Then ret = True
+        If Not flags.Equals(0) Then ret = True
         Try
-            hidden = DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACHMENT_HIDDEN), String)
+            cid = DirectCast(at.PropertyAccessor.GetProperty(PR_ATTACH_CONTENT_ID), String)
         Catch ex As Exception
         End Try
-        If String.IsNullOrEmpty(hidden) = False Then ret = True
+        If String.IsNullOrEmpty(cid) = False Then ret = True
         If at.Type = Microsoft.Office.Interop.Outlook.OlAttachmentType.olOLE Then ret = True    'インライン画像
 
         Return ret
@@ -142,7 +142,7 @@ Public Class ZennetroPpapUtil
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Overloads Shared Function CheckAddrList(ByVal mItem As Microsoft.Office.Interop.Outlook.MailItem) As AddrList
-        Dim PR_RECIP As String = "http://schemas.microsoft.com/mapi/proptag/0x39FE001E"
+        Dim PR_SMTP_ADDRESS As String = "http://schemas.microsoft.com/mapi/proptag/0x39FE001E"
         Dim PR_CONTACT_EMAIL_1 As String = "http://schemas.microsoft.com/mapi/id/{00062004-0000-0000-C000-000000000046}/8084001E"
 
         Dim addrList As New AddrList()
@@ -172,7 +172,7 @@ Public Class ZennetroPpapUtil
                     strAddress = objEntry.Address
                 End If
             ElseIf objEntry.Type.CompareTo("EX") = 0 Then
-                strAddress = TryCast(r.PropertyAccessor.GetProperty(PR_RECIP), String)
+                strAddress = TryCast(r.PropertyAccessor.GetProperty(PR_SMTP_ADDRESS), String)
             Else
                 strAddress = objEntry.Address
             End If
@@ -345,7 +345,7 @@ Public Class ZennetroPpapUtil
     Public Shared Sub CopyAddrList(ByVal srcItem As Microsoft.Office.Interop.Outlook.MailItem, ByVal dstItem As Microsoft.Office.Interop.Outlook.MailItem)
         ' Recipients are first gathered by type, then added to dstItem as To, then CC, then BCC,
         ' each written as "Name <address>" and resolved.
-        Dim PR_RECIP As String = "http://schemas.microsoft.com/mapi/proptag/0x39FE001E"
+        Dim PR_SMTP_ADDRESS As String = "http://schemas.microsoft.com/mapi/proptag/0x39FE001E"
         Dim PR_CONTACT_EMAIL_1 As String = "http://schemas.microsoft.com/mapi/id/{00062004-0000-0000-C000-000000000046}/8084001E"
 
         Dim toList As New List(Of String)
@@ -366,7 +366,7 @@ Public Class ZennetroPpapUtil
                     Address = objEntry.Address
                 End If
             ElseIf objEntry.Type.CompareTo("EX") = 0 Then
-                Address = TryCast(r.PropertyAccessor.GetProperty(PR_RECIP), String)
+                Address = TryCast(r.PropertyAccessor.GetProperty(PR_SMTP_ADDRESS), String)
             Else
                 Address = objEntry.Address
             End If
