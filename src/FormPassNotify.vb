@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 
 Public Class FormPassNotify
-    Private Sub FormPassNotify_Load(sdnder As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormPassNotify_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim sysIns As ZennetroPpapSysIns = ZennetroPpapSysIns.GetInstance
 
         Me.textNotify.Text = sysIns.PassNotify
@@ -17,14 +17,14 @@ Public Class FormPassNotify
             ' The placeholders must match exactly, including case. A missing one only warns, and
             ' answering Yes saves the template without it.
             Dim wZipFileInx As Integer = wMessage.IndexOf("<%ZIPFILE%>")
-            Dim wPasswardNoinx As Integer = wMessage.IndexOf("<%PASSWORD%>")
+            Dim wPasswordInx As Integer = wMessage.IndexOf("<%PASSWORD%>")
 
-            If wZipFileInx < 0 OrElse wPasswardNoinx < 0 Then
+            If wZipFileInx < 0 OrElse wPasswordInx < 0 Then
                 Dim wErr As String = ""
                 If wZipFileInx < 0 Then
                     wErr = "<%ZIPFILE%> "
                 End If
-                If wPasswardNoinx < 0 Then
+                If wPasswordInx < 0 Then
                     wErr = wErr & "<%PASSWORD%> "
                 End If
                 wErr = wErr & "が含まれていませんが良いですか？"

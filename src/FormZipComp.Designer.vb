@@ -22,7 +22,7 @@ Partial Class FormZipComp
     'コード エディタを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.cmdCencel = New System.Windows.Forms.Button()
+        Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdSend = New System.Windows.Forms.Button()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -35,14 +35,14 @@ Partial Class FormZipComp
         Me.Label1 = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
-        'cmdCencel
+        'cmdCancel
         '
-        Me.cmdCencel.Location = New System.Drawing.Point(230, 143)
-        Me.cmdCencel.Name = "cmdCencel"
-        Me.cmdCencel.Size = New System.Drawing.Size(75, 32)
-        Me.cmdCencel.TabIndex = 26
-        Me.cmdCencel.Text = "キャンセル"
-        Me.cmdCencel.UseVisualStyleBackColor = True
+        Me.cmdCancel.Location = New System.Drawing.Point(230, 143)
+        Me.cmdCancel.Name = "cmdCancel"
+        Me.cmdCancel.Size = New System.Drawing.Size(75, 32)
+        Me.cmdCancel.TabIndex = 26
+        Me.cmdCancel.Text = "キャンセル"
+        Me.cmdCancel.UseVisualStyleBackColor = True
         '
         'cmdSend
         '
@@ -146,7 +146,7 @@ Partial Class FormZipComp
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.MintCream
         Me.ClientSize = New System.Drawing.Size(413, 183)
-        Me.Controls.Add(Me.cmdCencel)
+        Me.Controls.Add(Me.cmdCancel)
         Me.Controls.Add(Me.cmdSend)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.Label3)
@@ -165,7 +165,7 @@ Partial Class FormZipComp
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents cmdCencel As Button
+    Friend WithEvents cmdCancel As Button
     Friend WithEvents cmdSend As Button
     Friend WithEvents Label4 As Label
     Friend WithEvents Label3 As Label

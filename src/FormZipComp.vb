@@ -16,7 +16,7 @@ Public Class FormZipComp
         chkPasswordMail.Checked = sysins.SysEnv.DefPassMail
     End Sub
 
-    Private Sub cmdCencel_Click(sender As Object, e As EventArgs) Handles cmdCencel.Click
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         DialogResult = Windows.Forms.DialogResult.Cancel
         Close()
 

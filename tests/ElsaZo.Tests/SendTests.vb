@@ -90,7 +90,7 @@ Public Class SendTests
     <Fact>
     Public Sub CancelStopsTheSend()
         Dim mail = Host.Compose("x@outside.example", "", "", "s", "b", MakeFiles("a.txt", "A", "b.txt", "B"))
-        WhenShown(Of FormZipComp)(Sub(f) Click(f, "cmdCencel"))
+        WhenShown(Of FormZipComp)(Sub(f) Click(f, "cmdCancel"))
         Assert.False(Host.Send(mail))
         Verify()
         Assert.Equal({"a.txt", "b.txt"}, Attached(mail))
