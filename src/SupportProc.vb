@@ -352,7 +352,6 @@ Public Class ZennetroPpapUtil
         Dim ccList As New List(Of String)
         Dim bccList As New List(Of String)
 
-        Dim sysIns As ZennetroPpapSysIns = ZennetroPpapSysIns.GetInstance()
         For Each r As Microsoft.Office.Interop.Outlook.Recipient In srcItem.Recipients
 
             ' アドレスを取り出す ２０１７／0７／２２ [START]
@@ -373,7 +372,6 @@ Public Class ZennetroPpapUtil
             ' アドレスを取り出す ２０１７／0７／２２ [END]
 
             Address = r.Name & " <" & Address & ">"
-            Dim addr As New AddrInfo
             If r.Type = Microsoft.Office.Interop.Outlook.OlMailRecipientType.olTo Then
                 toList.Add(Address)
             ElseIf r.Type = Microsoft.Office.Interop.Outlook.OlMailRecipientType.olCC Then
