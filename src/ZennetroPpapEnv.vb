@@ -46,9 +46,9 @@ Imports System.Xml.Serialization
     Public Shared Function XmlDeserialize(ByVal xmlFile As String) As ZennetroPpapEnv
        ' A missing or malformed file throws here. Nothing is caught in this method.
        Dim retInstance As ZennetroPpapEnv = Nothing
-       Dim serializer1 As New XmlSerializer(GetType(ZennetroPpapEnv))
-       Using reader1 As New System.IO.StreamReader(xmlFile, System.Text.Encoding.UTF8)
-           retInstance = CType(serializer1.Deserialize(reader1), ZennetroPpapEnv)
+       Dim serializer As New XmlSerializer(GetType(ZennetroPpapEnv))
+       Using reader As New System.IO.StreamReader(xmlFile, System.Text.Encoding.UTF8)
+           retInstance = CType(serializer.Deserialize(reader), ZennetroPpapEnv)
        End Using
        Return retInstance
    End Function
